@@ -1,0 +1,5 @@
+namespace Actualitzador.My {
+    internal static class MyProject {
+        internal static readonly MyComputer Computer = new MyComputer();
+    }
+}
