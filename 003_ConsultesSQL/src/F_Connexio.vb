@@ -122,6 +122,10 @@ Public Class F_Connexio
 
         Dim CMB As OleDbCommandBuilder
         DA.SelectCommand = CMD
+        ' With the key, the refill after a concurrency error merges into the edited row: its
+        ' original values become the ones that won, so the next save goes through.
+        DA.MissingSchemaAction = MissingSchemaAction.AddWithKey
+        DA.FillLoadOption = LoadOption.PreserveChanges
         ' The builder derives the UPDATE from this SELECT. Only updates are wired, and Guardar
         ' saves only modified rows.
         CMB = New OleDbCommandBuilder(DA)

@@ -64,6 +64,8 @@ public class OleDbDataAdapter : IDisposable
     }
     public OleDbCommand SelectCommand { set { Inner.SelectCommand = value.Inner; } }
     public OleDbCommand UpdateCommand { set { Inner.UpdateCommand = value.Inner; } }
+    public MissingSchemaAction MissingSchemaAction { set { Inner.MissingSchemaAction = value; } }
+    public LoadOption FillLoadOption { set { Inner.FillLoadOption = value; } }
     public int Fill(DataTable table) { return Inner.Fill(table); }
     public int Update(DataTable table) { return Inner.Update(table); }
     public void Dispose() { Inner.Dispose(); }
