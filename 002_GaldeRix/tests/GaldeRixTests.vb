@@ -132,7 +132,9 @@ Public Class GaldeRixTests
         Mestres.M_ConnexionsD.PerformClick()
         DobleClic(Document(Of F_Llista)(Principal), 1)
 
-        Dim Fitxa = Document(Of F_Connexio)(Principal)
+        ' A window of its own, so that its activation loads its messages.
+        Dim Fitxa = Application.OpenForms.OfType(Of F_Connexio).Single
+        Assert.True(Fitxa.TopLevel)
         Assert.Equal("B", Fitxa.TXT_CODI_BD.Text)
         Assert.Equal("ODBC", Fitxa.CMB_TIPUS_BD.SelectedValue)
         Assert.True(Fitxa.TXT_DESC_BD.ReadOnly)

@@ -13,11 +13,13 @@ Public Module M_Consultes
         Return Llista
     End Function
 
+    ' The card is a window of its own: a docked form is never activated, and its activation
+    ' loads its messages.
     Private Sub Obrir_Connexio(Llista As F_Llista, Registre As DataRowView)
         Dim Fitxa As New F_Connexio
         Fitxa.Tag = Registre
         Fitxa.MyCaller = Llista
-        Fitxa.Show(Llista.DockPanel)
+        Fitxa.Show()
     End Sub
 
     Public Function Llista_Consultes() As F_Llista
