@@ -71,8 +71,8 @@ Public Class GaldeRixTests
         End Get
     End Property
 
-    Private Function Document(Of T)(Principal As GaldeRix.F_Principal) As T
-        Return Principal.DockPanel.Documents.OfType(Of T).Last
+    Private Function Document(Principal As GaldeRix.F_Principal) As F_Llista
+        Return Principal.DockPanel.Documents.OfType(Of F_Llista).Last
     End Function
 
     Private Function Graella(Llista As F_Llista) As DataGridView
@@ -123,14 +123,14 @@ Public Class GaldeRixTests
     Public Sub PanelItemOpensItsMasterWithItsRows()
         Dim Principal = Engegar()
         Mestres.M_UsuarisD.PerformClick()
-        Assert.Equal("PC1", Files(Document(Of F_Llista)(Principal))(0)("EQUIP"))
+        Assert.Equal("PC1", Files(Document(Principal))(0)("EQUIP"))
     End Sub
 
     <Fact>
     Public Sub ConnectionRowOpensItsCardReadOnly()
         Dim Principal = Engegar()
         Mestres.M_ConnexionsD.PerformClick()
-        DobleClic(Document(Of F_Llista)(Principal), 1)
+        DobleClic(Document(Principal), 1)
 
         ' A window of its own, so that its activation loads its messages.
         Dim Fitxa = Application.OpenForms.OfType(Of F_Connexio).Single
@@ -182,8 +182,8 @@ Public Class GaldeRixTests
     Private Function Executar(Fila As Integer) As DataRowCollection
         Dim Principal = Engegar()
         Mestres.M_ExeConsultes_D.PerformClick()
-        DobleClic(Document(Of F_Llista)(Principal), Fila)
-        Return Files(Document(Of F_Llista)(Principal))
+        DobleClic(Document(Principal), Fila)
+        Return Files(Document(Principal))
     End Function
 
     <Fact>
