@@ -43,6 +43,7 @@ Friend Class F_Hello
         ' transparent, including any inside the logo.
         LogoPetiteta.MakeTransparent(colorTest)
         e.Graphics.DrawImage(LogoPetiteta, 0, 0)
+        LogoPetiteta.Dispose()
 
     End Sub
 

@@ -177,6 +177,37 @@ Public Class GaldeRixTests
         Assert.Equal("Meus", Files(Llista)(0)("DESC_BD"))
     End Sub
 
+    <Fact>
+    Public Sub RecordDeletedMeanwhileShowsTheMessageAndTheNextCloseEndsTheCard()
+        Conectar()
+        Dim Llista = Llista_Connexions()
+        Dim Fitxa = Obrir_Fitxa(Llista)
+        Editar(Fitxa, "Meus")
+        Sql("c:/galderix/galderix.mdb", "DELETE FROM CONNEXIONS WHERE CODI_BD = 'A'")
+
+        Fitxa.Close()
+        Assert.Equal({"F_Connexió"}, Missatges)
+        Fitxa.Close()
+        Assert.True(Fitxa.IsDisposed)
+        Assert.Equal("B", Files(Llista)(0)("CODI_BD"))
+    End Sub
+
+    <Fact>
+    Public Sub FailedSaveKeepsTheCardOpenWithItsEdits()
+        Conectar()
+        Dim Fitxa = Obrir_Fitxa(Llista_Connexions())
+        Editar(Fitxa, "Meus")
+        Sql("c:/galderix/galderix.mdb", "CREATE TRIGGER T BEFORE UPDATE ON CONNEXIONS BEGIN SELECT RAISE(ABORT, 'Bloquejada'); END")
+
+        Fitxa.Close()
+        Assert.Equal({"F_Connexió"}, Missatges)
+        Assert.False(Fitxa.IsDisposed)
+
+        Sql("c:/galderix/galderix.mdb", "DROP TRIGGER T")
+        Fitxa.Close()
+        Assert.Equal("Meus", Sql("c:/galderix/galderix.mdb", "SELECT DESC_BD FROM CONNEXIONS WHERE CODI_BD = 'A'"))
+    End Sub
+
     ' Runs the stored query of the row through the Executar Consultes item and returns the rows
     ' that the document on top shows.
     Private Function Executar(Fila As Integer) As DataRowCollection

@@ -50,9 +50,9 @@ Public Class F_Connexio
         Try
             Rutina = "GaldeRix: Connexió"
 
-            ' Closing is the only place the record is saved. A concurrency error from Guardar
-            ' lands in the handler below and cancels the close.
-            Guardar(DT.Rows(0))
+            ' Closing is the only place the record is saved. An error from Guardar lands in the
+            ' handlers below and cancels the close. A record deleted meanwhile leaves no row to save.
+            If DT.Rows.Count > 0 Then Guardar(DT.Rows(0))
 
             ' When the edited record is the active connection, its open OLE DB and ODBC
             ' connections are closed and the active code is cleared so the app reconnects with the
@@ -88,6 +88,8 @@ Public Class F_Connexio
             ' won.
             CalRefrescar = True
 
+            e.Cancel = True
+        Catch ex As Exception
             e.Cancel = True
         End Try
     End Sub
@@ -207,8 +209,8 @@ Public Class F_Connexio
                     ex.Row.AcceptChanges()
                     Guardar(DT.Rows(0))
                 Else
-                    ex.Row.Delete()
-                    ex.Row.AcceptChanges()
+                    DT.Rows(0).Delete()
+                    DT.Rows(0).AcceptChanges()
                     Throw ex
                 End If
             Else
@@ -239,6 +241,8 @@ Public Class F_Connexio
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The edits are kept: the close is cancelled.
+            Throw
         End Try
 
     End Sub
@@ -333,6 +337,8 @@ Public Class F_Connexio
             End If
         Catch ex As Exception
             MsgBox(ex.Message, vbOKOnly + vbCritical, "Error triant el camí a la bbdd...")
+        Finally
+            myPath.Dispose()
         End Try
     End Sub
 
