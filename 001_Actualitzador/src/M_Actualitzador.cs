@@ -1,5 +1,4 @@
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.ApplicationServices;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Data.OleDb;
@@ -104,7 +103,7 @@ namespace Actualitzador
 
                 M_Zaltarex_Class.Desconectar();
                 // An empty fourth line in updater.ini means nothing is launched after the update.
-                if (Operators.CompareString(Ruta_PostExe, "", false) != 0) {
+                if (!string.IsNullOrEmpty(Ruta_PostExe)) {
                     ProcessStartInfo P = new ProcessStartInfo();
                     P.FileName = Ruta_PostExe;
                     P.UseShellExecute = true;
@@ -113,10 +112,7 @@ namespace Actualitzador
             }
             catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex);
-                Exception E = ex;
-                MessageBox.Show(E.Message, "Updater", MessageBoxButtons.OK, MessageBoxIcon.Hand);
-                ProjectData.ClearProjectError();
+                MessageBox.Show(ex.Message, "Updater", MessageBoxButtons.OK, MessageBoxIcon.Hand);
             }
         }
 
@@ -171,7 +167,7 @@ namespace Actualitzador
         internal static void ActualitzarVersio_Abans()
         {
             String FitxerOrigen = FileSystem.Dir(Ruta_Origen, FileAttribute.Directory);
-            while (Operators.CompareString(FitxerOrigen, ".", false) == 0 | Operators.CompareString(FitxerOrigen, "..", false) == 0)
+            while (FitxerOrigen == "." || FitxerOrigen == "..")
             {
                 FitxerOrigen = FileSystem.Dir();
             }

@@ -4,7 +4,6 @@ using System;
 using System.Data;
 using System.Data.OleDb;
 using System.IO;
-using Actualitzador;
 namespace Actualitzador
 {
     [StandardModule]
@@ -29,13 +28,11 @@ namespace Actualitzador
                 // Abre la base de datos de galderix
                 ObrirBBDD();
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(ex);
                 // Any failure at all, including a missing INI or a failed local database, is
                 // treated as offline. If the local database fails, the main one is never opened.
                 OFFLINE = true;
-                ProjectData.ClearProjectError();
             }
         }
 
