@@ -117,8 +117,7 @@ Public Class F_Connexio
 
     'Enganxar DE BBDD i Bindings
     Private Sub Form_Bindings()
-        Dim CMD As New OleDbCommand
-        CMD = BD.CreateCommand
+        Dim CMD As OleDbCommand = BD.CreateCommand
 
         CMD.CommandText = Consulta(CMD)
 
@@ -145,17 +144,17 @@ Public Class F_Connexio
         TXT_DESC_BD.MaxLength = 100
 
         'TIPUS_BD
-        Dim Cates As New List(Of F_Connexio.Tipus)
+        Dim Llista_Tipus As New List(Of F_Connexio.Tipus)
 
         ' Valor is both the display and the value member, so TIPUS_BD is stored as "OLEDB" or
         ' "ODBC".
         Dim _tipus As New F_Connexio.Tipus
         _tipus.Valor = "OLEDB"
-        Cates.Add(_tipus)
+        Llista_Tipus.Add(_tipus)
 
         _tipus = New F_Connexio.Tipus
         _tipus.Valor = "ODBC"
-        Cates.Add(_tipus)
+        Llista_Tipus.Add(_tipus)
 
         'Configuració del combo TIPUS
         CMB_TIPUS_BD.AutoCompleteMode = AutoCompleteMode.Suggest
@@ -163,7 +162,7 @@ Public Class F_Connexio
         CMB_TIPUS_BD.FormattingEnabled = True
 
         'Origen de dades
-        CMB_TIPUS_BD.DataSource = Cates
+        CMB_TIPUS_BD.DataSource = Llista_Tipus
         CMB_TIPUS_BD.DisplayMember = "Valor"
         CMB_TIPUS_BD.ValueMember = "Valor"
 
